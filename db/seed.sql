@@ -15,3 +15,4 @@ insert into doc_subtipoDocumento values (1,1,'Solicitud de servicio','SOL','E1')
 insert into doc_estadoTipoDocumento values (1,1,'Cerrada',0,'E1'), (2,1,'Abierta',1,'E1'), (3,2,'Nueva',1,'E1');
 insert into ort_departamentoSolicitud values (1,'Mantenimiento',1,'E1'), (2,'Compras',0,'E1'), (3,'Producción',1,'E1');
 insert into gui_textoDefecto values (1,'txt_notas','Falla eléctrica','El equipo no enciende.','E1'), (2,'txt_notas','Ruido','El equipo hace ruido al operar.','E1'), (3,'txt_otro','Otro campo','No es un motivo.','E1');
+insert into doc_documento (eid, prefijo, documento_numero) values ('E1','REC',7), ('E2','SOL',50);
