@@ -74,15 +74,6 @@ Public Class Sitio
     End Function
 
     Public Shared Function Fila(ByVal sql As String, ByVal ParamArray valores() As Object) As DataRow
-        Using cnn As New MySqlConnection("Server=127.0.0.1;Database=mantenimiento;User ID=web;Password=web")
-            Dim cmd As New MySqlCommand(sql, cnn)
-            For i As Integer = 0 To valores.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, valores(i))
-            Next
-            Dim dtt As New DataTable()
-            cnn.Open()
-            dtt.Load(cmd.ExecuteReader())
-            Return dtt.Rows.Cast(Of DataRow).FirstOrDefault()
-        End Using
+        Return capadatos.BaseDatos.f_dtt(sql, valores).Rows.Cast(Of DataRow).FirstOrDefault()
     End Function
 End Class
