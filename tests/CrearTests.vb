@@ -4,9 +4,7 @@ Imports System.IO
 Public Class CrearTests
     ' Signs in as ana, picks the client, the branch and the equipment when given, and creates the request.
     Private Shared Function Crear(ByVal cliente As String, ByVal sucursal As String, ByVal equipo As String, ByVal ParamArray pares() As String) As Sitio
-        Dim s As Sitio = Sitio.Entrar("ana")
-        s.Enviar("drpCliente", "drpCliente", If(cliente = "1", "2", "1"))
-        s.Enviar("drpCliente", "drpCliente", cliente)
+        Dim s As Sitio = Sitio.ConCliente(cliente)
         If s.Elegido("drpSucursal") <> sucursal Then s.Enviar("drpSucursal", "drpSucursal", sucursal)
         If equipo <> "" Then s.Enviar("drpEquipo", "drpEquipo", equipo)
         s.Enviar("", {"btnCrear", "Crear", "txtMotivo", "No arranca"}.Concat(pares).ToArray())

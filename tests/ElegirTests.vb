@@ -2,17 +2,9 @@ Imports samm_logica
 
 ' Jobs 3 to 7: choosing a client, branch, equipment or reason, and searching.
 Public Class ElegirTests
-    ' Clients start on the first one, so picking it takes a change to another client first.
-    Private Shared Function ConAcme() As Sitio
-        Dim s As Sitio = Sitio.Entrar("ana")
-        s.Enviar("drpCliente", "drpCliente", "2")
-        s.Enviar("drpCliente", "drpCliente", "1")
-        Return s
-    End Function
-
     <Fact>
     Public Sub ElegirClienteYSucursal_CarganSucursalesYEquipos()
-        Dim s As Sitio = ConAcme()
+        Dim s As Sitio = Sitio.ConCliente("1")
         Assert.Equal({"1", "2"}, s.Opciones("drpSucursal"))
         Assert.Equal({"", "1"}, s.Opciones("drpEquipo"))
         s.Enviar("drpSucursal", "drpSucursal", "2")

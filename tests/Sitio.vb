@@ -20,6 +20,15 @@ Public Class Sitio
         Return s
     End Function
 
+    ' Signs in as ana and picks the client. The list starts on its first client, and picking the one
+    ' already chosen fires no change, so another client is picked first.
+    Public Shared Function ConCliente(ByVal cliente As String) As Sitio
+        Dim s As Sitio = Entrar("ana")
+        s.Enviar("drpCliente", "drpCliente", If(cliente = "1", "2", "1"))
+        s.Enviar("drpCliente", "drpCliente", cliente)
+        Return s
+    End Function
+
     Private Sub Recibir(ByVal respuesta As HttpResponseMessage)
         url = respuesta.RequestMessage.RequestUri
         Html = respuesta.Content.ReadAsStringAsync().Result
