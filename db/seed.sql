@@ -3,7 +3,8 @@ use mantenimiento;
 insert into seg_usuario values (1,'ana',sha2('demo',256),'Ana Pérez','ana@localhost','ADMIN','E1'), (2,'luis',sha2('demo',256),'Luis Gómez','luis@localhost','CONSULTA','E1'), (3,'carla',sha2('demo',256),'Carla Ruiz','carla@localhost','ADMIN','E1');
 insert into seg_permiso values ('ADMIN','doc_documento_solicitud','crear'), ('CONSULTA','doc_documento_solicitud','consultar');
 insert into ter_tercero values (1,'Acme Industrial',1,'Jorge Acme','Av. Central 100','555-1000','acme@localhost','555-1001',1,'E1'), (2,'Beta Servicios',1,'Marta Beta','Calle 2 #20','555-2000','beta@localhost','555-2001',2,'E1'),
-  (3,'O''Brien Ltda',1,'Sean O''Brien','Ruta 3 km 5','555-3000','obrien@localhost','555-3001',1,'E1'), (4,'Proveedor SA',0,'','','','','',1,'E1');
+  (3,'O''Brien Ltda',1,'Sean O''Brien','Ruta 3 km 5','555-3000','obrien@localhost','555-3001',1,'E1'), (4,'Proveedor SA',0,'','','','','',1,'E1'),
+  (5,'Zeta Agro',1,'Zoe Zeta','Camino 5','555-5000','zeta@localhost','555-5001',5,'E1');
 insert into ter_sucursal values (1,1,'Acme Norte','Pedro Norte','Norte 1','555-1100','norte@localhost','555-1101',3,'E1'), (2,1,'Acme Sur','','Sur 2','555-1200','sur@localhost','555-1201',4,'E1'),
   (3,2,'Beta Centro','Rosa Centro','Centro 3','555-2100','','555-2101',2,'E1'), (4,3,'O''Brien Puerto','Liam Puerto','Puerto 4','555-3100','puerto@localhost','555-3101',1,'E1');
 insert into ter_contacto values (1,2,3,1,'E1'), (2,1,3,0,'E1');

@@ -112,7 +112,7 @@ Partial Class mob_app_nuevaSol
             ' With no search text, only the selected branch's equipment is listed. Search text
             ' lists matching equipment of the company regardless of client or branch.
             If p_str_filtro = "" Then
-                .DataSource = samm_datos.equ_equipo.f_dttequ_equipos("id_sucursal=" + Me.drpSucursal.SelectedValue, "equipo", "id,equipo", web.f_str_empresaActual("equ_equipo"))
+                .DataSource = samm_datos.equ_equipo.f_dttequ_equipos("id_sucursal=" + CStr(IIf(Me.drpSucursal.SelectedValue <> "", Me.drpSucursal.SelectedValue, 0)), "equipo", "id,equipo", web.f_str_empresaActual("equ_equipo"))
             Else
                 .DataSource = f_dtt_equiposXCMM(p_str_filtro, web.f_str_empresaActual("equ_equipo"))
             End If
@@ -183,14 +183,14 @@ Partial Class mob_app_nuevaSol
             Dim objEquipo As New samm_datos.equ_equipo( _
                                        CInt(IIf(drpEquipo.SelectedValue <> "", Me.drpEquipo.SelectedValue, 0)), -1)
             Dim strMensaje As String
-            Dim objSucursal As New samm_datos.ter_sucursal(CInt(Me.drpSucursal.SelectedValue), -1)
+            Dim objSucursal As New samm_datos.ter_sucursal(CInt(IIf(drpSucursal.SelectedValue <> "", Me.drpSucursal.SelectedValue, 0)), -1)
             Dim objTercero As New samm_datos.ter_tercero(CInt(Me.drpCliente.SelectedValue), -1)
 
             strMensaje = ""
             objsolicitud.a_int_id_departamentoSolicitud = CInt(Me.drpDepartamento.SelectedValue)
             objsolicitud.a_int_id_medioSolicitud = 3
             objsolicitud.a_int_id_equipo = objEquipo.a_int_id
-            objsolicitud.a_int_id_sucursal = CInt(drpSucursal.SelectedValue)
+            objsolicitud.a_int_id_sucursal = CInt(IIf(drpSucursal.SelectedValue <> "", drpSucursal.SelectedValue, 0))
             objsolicitud.a_dat_fecha_fh = Now
             ' The deadline depends on priority, the current time and the equipment. The suggested
             ' date is set equal to it.

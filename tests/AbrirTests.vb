@@ -17,7 +17,7 @@ Public Class AbrirTests
         Assert.Equal("Menú", s.Texto("hpl_menu"))
         Assert.Contains("Complete los campos obligatorios:", s.Html)
         ' Every client of the company, not the supplier nor the other company's.
-        Assert.Equal({"1", "2", "3"}, s.Opciones("drpCliente"))
+        Assert.Equal({"1", "2", "3", "5"}, s.Opciones("drpCliente"))
         Assert.Empty(s.Opciones("drpSucursal"))
         Assert.Equal({"2", "1"}, s.Opciones("drpSubtipo"))
         Assert.Equal("2", s.Elegido("drpPrioridad"))

@@ -78,11 +78,12 @@ Public Class CrearTests
     End Sub
 
     <Fact>
-    Public Sub Crear_SinSucursal_MuestraElMensajeYNoGuarda()
-        Dim intId As Object = Ultima()("id")
-        Dim s As Sitio = Sitio.Entrar("ana")
-        s.Enviar("", "btnCrear", "Crear", "txtMotivo", "No arranca")
-        Assert.NotEmpty(s.Texto("lbl_mensaje"))
-        Assert.Equal(intId, Ultima()("id"))
+    Public Sub Crear_ClienteSinSucursales_ContactoDelCliente()
+        ' The branch list is empty; no validator script runs here to stop the post.
+        Dim s As Sitio = Crear("5", "", "")
+        Dim r As DataRow = Ultima()
+        Assert.Equal("REC - " & CStr(r("documento_numero")), s.Texto("lbl_nuevaSOL"))
+        Assert.Equal({"5", "0", "Zoe Zeta", "Camino 5", "zeta@localhost", "5"},
+                     {r("id_tercero_cliente"), r("id_sucursal"), r("solicitante"), r("direccion"), r("email"), r("id_zona")}.Select(Function(v) CStr(v)))
     End Sub
 End Class
