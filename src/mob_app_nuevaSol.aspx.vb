@@ -12,7 +12,7 @@ Partial Class mob_app_nuevaSol
         ' Lists are bound only on the first request. On postbacks they come back from view state,
         ' and binding them again would reset the user's choices.
         If Not IsPostBack Then
-            ' Clients are loaded first: when only one client results, this also loads its branches
+            ' Clients are loaded first: this also loads the first client's branches
             ' and equipment, and the controls set up below then act on those lists.
             s_cargarCliente("")
             Me.s_inicializarControles()
@@ -85,10 +85,9 @@ Partial Class mob_app_nuevaSol
                 .DataBind()
             End With
         End If
-        ' With exactly one client there is nothing to change to, so SelectedIndexChanged cannot
-        ' fire. Branches and equipment are loaded here instead. With zero or several clients, they
-        ' wait for the user's pick.
-        If drpCliente.Items.Count = 1 Then
+        ' The first client starts selected, and picking it again fires no SelectedIndexChanged, so
+        ' its branches and equipment are loaded here. With no clients, they are left as they are.
+        If drpCliente.Items.Count > 0 Then
             Me.s_seleccionarCliente()
         End If
     End Sub

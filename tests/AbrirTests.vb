@@ -18,7 +18,9 @@ Public Class AbrirTests
         Assert.Contains("Complete los campos obligatorios:", s.Html)
         ' Every client of the company, not the supplier nor the other company's.
         Assert.Equal({"1", "2", "3", "5"}, s.Opciones("drpCliente"))
-        Assert.Empty(s.Opciones("drpSucursal"))
+        ' The first client starts chosen, with its branches and equipment.
+        Assert.Equal({"1", "2"}, s.Opciones("drpSucursal"))
+        Assert.Equal({"", "1"}, s.Opciones("drpEquipo"))
         Assert.Equal({"2", "1"}, s.Opciones("drpSubtipo"))
         Assert.Equal("2", s.Elegido("drpPrioridad"))
         Assert.Equal({"1", "3"}, s.Opciones("drpDepartamento"))

@@ -4,9 +4,10 @@ Imports samm_logica
 Public Class ElegirTests
     <Fact>
     Public Sub ElegirClienteYSucursal_CarganSucursalesYEquipos()
-        Dim s As Sitio = Sitio.ConCliente("1")
-        Assert.Equal({"1", "2"}, s.Opciones("drpSucursal"))
-        Assert.Equal({"", "1"}, s.Opciones("drpEquipo"))
+        Dim s As Sitio = Sitio.ConCliente("2")
+        Assert.Equal({"3"}, s.Opciones("drpSucursal"))
+        Assert.Equal({"", "3"}, s.Opciones("drpEquipo"))
+        s.Enviar("drpCliente", "drpCliente", "1")
         s.Enviar("drpSucursal", "drpSucursal", "2")
         Assert.Equal({"", "2"}, s.Opciones("drpEquipo"))
     End Sub

@@ -20,12 +20,10 @@ Public Class Sitio
         Return s
     End Function
 
-    ' Signs in as ana and picks the client. The list starts on its first client, and picking the one
-    ' already chosen fires no change, so another client is picked first.
+    ' Signs in as ana and picks the client, unless the list starts on it.
     Public Shared Function ConCliente(ByVal cliente As String) As Sitio
         Dim s As Sitio = Entrar("ana")
-        s.Enviar("drpCliente", "drpCliente", If(cliente = "1", "2", "1"))
-        s.Enviar("drpCliente", "drpCliente", cliente)
+        If s.Elegido("drpCliente") <> cliente Then s.Enviar("drpCliente", "drpCliente", cliente)
         Return s
     End Function
 
