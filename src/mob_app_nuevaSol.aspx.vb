@@ -109,7 +109,7 @@ Partial Class mob_app_nuevaSol
     Public Sub s_cargarEquipo(ByVal p_str_filtro As String)
         With drpEquipo
             ' With no search text, only the selected branch's equipment is listed. Search text
-            ' lists matching equipment of the company regardless of client or branch.
+            ' lists matching equipment of the company in any branch, of the clients the user may see.
             If p_str_filtro = "" Then
                 .DataSource = samm_datos.equ_equipo.f_dttequ_equipos("id_sucursal=" + CStr(IIf(Me.drpSucursal.SelectedValue <> "", Me.drpSucursal.SelectedValue, 0)), "equipo", "id,equipo", web.f_str_empresaActual("equ_equipo"))
             Else
@@ -293,7 +293,12 @@ Partial Class mob_app_nuevaSol
         Me.s_cargarEquipo(p_str_texto)
     End Sub
     Private Function f_dtt_equiposXCMM(ByVal p_str_texto As String, ByVal p_str_eid As String) As DataTable
-        Dim p_dtt_equipos As DataTable = samm_datos.equ_equipo.f_dttequ_equipos("equipo like '%" + Replace(p_str_texto, "'", "''") + "%'", "equipo", "id,equipo", p_str_eid)
+        Dim strFiltro As String = "equipo like '%" + Replace(p_str_texto, "'", "''") + "%'"
+        ' As in the client list, a user with contact rows sees only the clients where the contact is active.
+        If f_dtt_contactosXUsuario(web.f_int_usuarioActual(), web.f_str_empresaActual("ter_contacto")).Rows.Count > 0 Then
+            strFiltro += " and id_tercero in (select id_tercero from ter_contacto where ter_contacto.active=1 and id_usuario=" + CStr(web.f_int_usuarioActual()) + ")"
+        End If
+        Dim p_dtt_equipos As DataTable = samm_datos.equ_equipo.f_dttequ_equipos(strFiltro, "equipo", "id,equipo", p_str_eid)
         Return p_dtt_equipos
     End Function
 
@@ -323,7 +328,7 @@ Partial Class mob_app_nuevaSol
     End Sub
     Private Function f_dtt_contactosXUsuario(ByVal p_int_idUsuario As Integer, ByVal p_str_eid As String) As DataTable
 
-        ' Only id_tercero is fetched, since the caller just counts the rows.
+        ' Only id_tercero is fetched, since the callers just count the rows.
         Dim dtt_contactos As DataTable = samm_datos.ter_contacto.f_dttter_contactos("id_usuario=" + CStr(p_int_idUsuario), "", "id_tercero", p_str_eid)
         Return dtt_contactos
     End Function

@@ -42,5 +42,8 @@ Public Class AbrirTests
         ' The search keeps to her clients: "Acme" matches, but her contact there is inactive.
         s.Enviar("", "rbl_buscar", "0", "txt_buscar", "Acme", "btn_buscar", "Buscar")
         Assert.Empty(s.Opciones("drpCliente"))
+        ' So does the equipment search: "Compresor A1" is Acme's.
+        s.Enviar("", "rbl_buscar", "1", "txt_buscar", "compresor", "btn_buscar", "Buscar")
+        Assert.Equal({"", "3"}, s.Opciones("drpEquipo"))
     End Sub
 End Class
