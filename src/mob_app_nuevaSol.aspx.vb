@@ -127,7 +127,7 @@ Partial Class mob_app_nuevaSol
         'Carga los ítems del combo
         With drpPrioridad
             ' The code column is fetched only so the default below can be found.
-            .DataSource = samm_datos.doc_prioridadDocumento.f_dttdoc_prioridadDocumentos("id_tipodocumento=" + CStr(1), "", "id,prioridadDocumento,prioridadDocumento_codigo", web.f_str_empresaActual("doc_prioridadDocumento"))
+            .DataSource = samm_datos.doc_prioridadDocumento.f_dttdoc_prioridadDocumentos("id_tipodocumento=1", "", "id,prioridadDocumento,prioridadDocumento_codigo", web.f_str_empresaActual("doc_prioridadDocumento"))
             .DataValueField = "id"
             .DataTextField = "prioridadDocumento"
             .DataBind()
@@ -298,8 +298,7 @@ Partial Class mob_app_nuevaSol
         If f_dtt_contactosXUsuario(web.f_int_usuarioActual(), web.f_str_empresaActual("ter_contacto")).Rows.Count > 0 Then
             strFiltro += " and id_tercero in (select id_tercero from ter_contacto where ter_contacto.active=1 and id_usuario=" + CStr(web.f_int_usuarioActual()) + ")"
         End If
-        Dim p_dtt_equipos As DataTable = samm_datos.equ_equipo.f_dttequ_equipos(strFiltro, "equipo", "id,equipo", p_str_eid)
-        Return p_dtt_equipos
+        Return samm_datos.equ_equipo.f_dttequ_equipos(strFiltro, "equipo", "id,equipo", p_str_eid)
     End Function
 
     Protected Sub drpEquipo_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles drpEquipo.SelectedIndexChanged
@@ -329,8 +328,7 @@ Partial Class mob_app_nuevaSol
     Private Function f_dtt_contactosXUsuario(ByVal p_int_idUsuario As Integer, ByVal p_str_eid As String) As DataTable
 
         ' Only id_tercero is fetched, since the callers just count the rows.
-        Dim dtt_contactos As DataTable = samm_datos.ter_contacto.f_dttter_contactos("id_usuario=" + CStr(p_int_idUsuario), "", "id_tercero", p_str_eid)
-        Return dtt_contactos
+        Return samm_datos.ter_contacto.f_dttter_contactos("id_usuario=" + CStr(p_int_idUsuario), "", "id_tercero", p_str_eid)
     End Function
     Private Sub s_mostrarImagenEquipo(ByRef p_obj_equipo As samm_datos.equ_equipo)
         Dim objCatalogo As New samm_datos.cat_catalogo_equipo(p_obj_equipo.a_int_id_catalogo_equipo, -1)
