@@ -153,8 +153,8 @@ Partial Class mob_app_nuevaSol
     Protected Sub drpMotivoServicio_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles drpMotivoServicio.SelectedIndexChanged
         ' The placeholder is skipped. Picking a reason replaces any text already typed.
         If drpMotivoServicio.SelectedValue <> "" Then
-            Dim gui_textoDefecto As New samm_datos.gui_textoDefecto(CInt(Me.drpMotivoServicio.SelectedValue), -1)
-            txtMotivo.Text = gui_textoDefecto.a_str_Texto
+            Dim objTextoDefecto As New samm_datos.gui_textoDefecto(CInt(Me.drpMotivoServicio.SelectedValue), -1)
+            txtMotivo.Text = objTextoDefecto.a_str_Texto
         End If
     End Sub
     Public Sub s_cargarMotivos()
